@@ -1,0 +1,31 @@
+' Stand-in for RootPro CAD's .NET API, which can't be had here: only what the add-in uses.
+
+''' <summary>
+''' イベントを処理するメソッド
+''' </summary>
+Public Delegate Sub DocumentEventHandler(ByVal sender As Object, ByVal e As DocumentEventArgs)
+Public Delegate Sub DocumentBeforeSaveEventHandler(ByVal sender As Object, ByVal e As DocumentBeforeSaveEventArgs)
+Public Delegate Sub CurrentLayerChangedEventHandler(ByVal sender As Object, ByVal e As CurrentLayerChangedEventArgs)
+Public Delegate Sub LayerEventHandler(ByVal sender As Object, ByVal e As LayerEventArgs)
+Public Delegate Sub LayerChangedEventHandler(ByVal sender As Object, ByVal e As LayerChangedEventArgs)
+Public Delegate Sub LayerDeletingEventHandler(ByVal sender As Object, ByVal e As LayerDeletingEventArgs)
+Public Delegate Sub CurrentDrawingChangedEventHandler(ByVal sender As Object, ByVal e As CurrentDrawingChangedEventArgs)
+Public Delegate Sub DrawingEventHandler(ByVal sender As Object, ByVal e As DrawingEventArgs)
+Public Delegate Sub DrawingChangedEventHandler(ByVal sender As Object, ByVal e As DrawingChangedEventArgs)
+Public Delegate Sub DrawingDeletingEventHandler(ByVal sender As Object, ByVal e As DrawingDeletingEventArgs)
+Public Delegate Sub LayoutEventHandler(ByVal sender As Object, ByVal e As LayoutEventArgs)
+Public Delegate Sub LayoutChangedEventHandler(ByVal sender As Object, ByVal e As LayoutChangedEventArgs)
+Public Delegate Sub LayoutDeletingEventHandler(ByVal sender As Object, ByVal e As LayoutDeletingEventArgs)
+Public Delegate Sub ColorsChangedEventHandler(ByVal sender As Object, ByVal e As ColorsChangedEventArgs)
+Public Delegate Sub ColorItemEventHandler(ByVal sender As Object, ByVal e As ColorItemEventArgs)
+Public Delegate Sub LinetypesChangedEventHandler(ByVal sender As Object, ByVal e As LinetypesChangedEventArgs)
+Public Delegate Sub LinetypeItemEventHandler(ByVal sender As Object, ByVal e As LinetypeItemEventArgs)
+Public Delegate Sub LinetypeItemDeletingEventHandler(ByVal sender As Object, ByVal e As LinetypeItemDeletingEventArgs)
+Public Delegate Sub LinewidthsChangedEventHandler(ByVal sender As Object, ByVal e As LinewidthsChangedEventArgs)
+Public Delegate Sub LinewidthItemEventHandler(ByVal sender As Object, ByVal e As LinewidthItemEventArgs)
+Public Delegate Sub ShapeSettingsEventHandler(ByVal sender As Object, ByVal e As ShapeSettingsEventArgs)
+Public Delegate Sub ShapeSettingsStyleEventHandler(ByVal sender As Object, ByVal e As ShapeSettingsStyleEventArgs)
+Public Delegate Sub ShapeSettingsStyleDeletingEventHandler(ByVal sender As Object, ByVal e As ShapeSettingsStyleDeletingEventArgs)
+Public Delegate Sub MasterDrawComponentEventHandler(ByVal sender As Object, ByVal e As MasterDrawComponentEventArgs)
+Public Delegate Sub MasterDrawComponentDeletingEventHandler(ByVal sender As Object, ByVal e As MasterDrawComponentDeletingEventArgs)
+Public Delegate Sub ShapeEventHandler(ByVal sender As Object, ByVal e As ShapeEventArgs)
