@@ -80,13 +80,26 @@ Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' フォームのクローズ
+    ''' </summary>
+    ''' <param name="sender">イベントの発行者</param>
+    ''' <param name="e">引数</param>
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Unticking each node runs eventTreeView_AfterCheck, which removes that event's handler,
+        ' so the closed form no longer logs or asks before the host saves.
+        For Each node As TreeNode In Me.eventTreeView.Nodes(0).Nodes
+            node.Checked = False
+        Next
+    End Sub
+
+    ''' <summary>
     ''' アプリケーションの終了
     ''' </summary>
     ''' <param name="sender">イベントの発行者</param>
     ''' <param name="e">引数</param>
     Public Sub app_ApplicationQuit(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Handlers are only removed when a node is unchecked, so they can still be called after
-        ' the form has been closed and disposed. This check skips the write in that case.
+        ' Handlers are removed when a node is unchecked or the form closes. This check still skips
+        ' the write if the text box is disposed while a handler is attached.
         If Me.eventTextBox.IsDisposed = False Then
             ' Unlike the other handlers, this entry ends with no line break, so whatever is logged
             ' next follows on the same line.
@@ -565,8 +578,7 @@ Public Class Form1
         If Me.eventTextBox.IsDisposed = False Then
             Me.eventTextBox.AppendText(sb.ToString())
         End If
-        ' The message box is modal, so the host's save waits until the user answers. It is shown
-        ' even when the text box has already been disposed.
+        ' The message box is modal, so the host's save waits until the user answers.
         result = MessageBox.Show("図面ファイルを保存しますか？", "保存の確認", MessageBoxButtons.YesNo)
         ' Only No sets Cancel. Yes leaves the value as it was, so a cancel already set by another
         ' handler is not undone here.

@@ -209,6 +209,13 @@ Public Class Form1Tests
             app.Raise("DocumentBeforeSave", e)
             Assert.Equal(cancelled, e.Cancel)
         Next
+
+        ' Once the window is closed, a save is neither asked about nor cancelled.
+        form.Close()
+        e = New DocumentBeforeSaveEventArgs(New Document("a.rpd"))
+        AnswerMessageBox("No")
+        app.Raise("DocumentBeforeSave", e)
+        Assert.False(e.Cancel)
     End Sub
 
 End Class
