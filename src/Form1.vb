@@ -732,7 +732,6 @@ Public Class Form1
                         child.Checked = e.Node.Checked
                     End If
                 Next
-                Exit Select
             Case "DocumentActivated"
                 If e.Node.Checked = True Then
                     ' AddHandler does not check for an existing subscription. A second add for the
@@ -744,14 +743,12 @@ Public Class Form1
                     ' and nothing happens if none is attached.
                     RemoveHandler app.DocumentActivated, New DocumentEventHandler(AddressOf app_DocumentActivated)
                 End If
-                Exit Select
             Case "DocumentAfterSave"
                 If e.Node.Checked = True Then
                     AddHandler app.DocumentAfterSave, New DocumentEventHandler(AddressOf app_DocumentAfterSave)
                 Else
                     RemoveHandler app.DocumentAfterSave, New DocumentEventHandler(AddressOf app_DocumentAfterSave)
                 End If
-                Exit Select
             Case "DocumentBeforeSave"
                 If e.Node.Checked = True Then
                     ' While this node is checked, every save in the host first shows the
@@ -761,224 +758,192 @@ Public Class Form1
                 Else
                     RemoveHandler app.DocumentBeforeSave, New DocumentBeforeSaveEventHandler(AddressOf app_DocumentBeforeSave)
                 End If
-                Exit Select
             Case "DocumentOpened"
                 If e.Node.Checked = True Then
                     AddHandler app.DocumentOpened, New DocumentEventHandler(AddressOf app_DocumentOpened)
                 Else
                     RemoveHandler app.DocumentOpened, New DocumentEventHandler(AddressOf app_DocumentOpened)
                 End If
-                Exit Select
             Case "DocumentClosed"
                 If e.Node.Checked = True Then
                     AddHandler app.DocumentClosed, New DocumentEventHandler(AddressOf app_DocumentClosed)
                 Else
                     RemoveHandler app.DocumentClosed, New DocumentEventHandler(AddressOf app_DocumentClosed)
                 End If
-                Exit Select
             Case "CurrentLayerChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.CurrentLayerChanged, New CurrentLayerChangedEventHandler(AddressOf app_CurrentLayerChanged)
                 Else
                     RemoveHandler app.CurrentLayerChanged, New CurrentLayerChangedEventHandler(AddressOf app_CurrentLayerChanged)
                 End If
-                Exit Select
             Case "LayerAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.LayerAdded, New LayerEventHandler(AddressOf app_LayerAdded)
                 Else
                     RemoveHandler app.LayerAdded, New LayerEventHandler(AddressOf app_LayerAdded)
                 End If
-                Exit Select
             Case "LayerChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LayerChanged, New LayerChangedEventHandler(AddressOf app_LayerChanged)
                 Else
                     RemoveHandler app.LayerChanged, New LayerChangedEventHandler(AddressOf app_LayerChanged)
                 End If
-                Exit Select
             Case "LayerDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.LayerDeleting, New LayerDeletingEventHandler(AddressOf app_LayerDeleting)
                 Else
                     RemoveHandler app.LayerDeleting, New LayerDeletingEventHandler(AddressOf app_LayerDeleting)
                 End If
-                Exit Select
             Case "CurrentDrawingChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.CurrentDrawingChanged, New CurrentDrawingChangedEventHandler(AddressOf app_CurrentDrawingChanged)
                 Else
                     RemoveHandler app.CurrentDrawingChanged, New CurrentDrawingChangedEventHandler(AddressOf app_CurrentDrawingChanged)
                 End If
-                Exit Select
             Case "DrawingAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.DrawingAdded, New DrawingEventHandler(AddressOf app_DrawingAdded)
                 Else
                     RemoveHandler app.DrawingAdded, New DrawingEventHandler(AddressOf app_DrawingAdded)
                 End If
-                Exit Select
             Case "DrawingChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.DrawingChanged, New DrawingChangedEventHandler(AddressOf app_DrawingChanged)
                 Else
                     RemoveHandler app.DrawingChanged, New DrawingChangedEventHandler(AddressOf app_DrawingChanged)
                 End If
-                Exit Select
             Case "DrawingDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.DrawingDeleting, New DrawingDeletingEventHandler(AddressOf app_DrawingDeleting)
                 Else
                     RemoveHandler app.DrawingDeleting, New DrawingDeletingEventHandler(AddressOf app_DrawingDeleting)
                 End If
-                Exit Select
             Case "LayoutAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.LayoutAdded, New LayoutEventHandler(AddressOf app_LayoutAdded)
                 Else
                     RemoveHandler app.LayoutAdded, New LayoutEventHandler(AddressOf app_LayoutAdded)
                 End If
-                Exit Select
             Case "LayoutChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LayoutChanged, New LayoutChangedEventHandler(AddressOf app_LayoutChanged)
                 Else
                     RemoveHandler app.LayoutChanged, New LayoutChangedEventHandler(AddressOf app_LayoutChanged)
                 End If
-                Exit Select
             Case "LayoutDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.LayoutDeleting, New LayoutDeletingEventHandler(AddressOf app_LayoutDeleting)
                 Else
                     RemoveHandler app.LayoutDeleting, New LayoutDeletingEventHandler(AddressOf app_LayoutDeleting)
                 End If
-                Exit Select
             Case "ColorsChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.ColorsChanged, New ColorsChangedEventHandler(AddressOf app_ColorsChanged)
                 Else
                     RemoveHandler app.ColorsChanged, New ColorsChangedEventHandler(AddressOf app_ColorsChanged)
                 End If
-                Exit Select
             Case "ColorItemChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.ColorItemChanged, New ColorItemEventHandler(AddressOf app_ColorItemChanged)
                 Else
                     RemoveHandler app.ColorItemChanged, New ColorItemEventHandler(AddressOf app_ColorItemChanged)
                 End If
-                Exit Select
             Case "LinetypesChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LinetypesChanged, New LinetypesChangedEventHandler(AddressOf app_LinetypesChanged)
                 Else
                     RemoveHandler app.LinetypesChanged, New LinetypesChangedEventHandler(AddressOf app_LinetypesChanged)
                 End If
-                Exit Select
             Case "LinetypeItemAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.LinetypeItemAdded, New LinetypeItemEventHandler(AddressOf app_LinetypeItemAdded)
                 Else
                     RemoveHandler app.LinetypeItemAdded, New LinetypeItemEventHandler(AddressOf app_LinetypeItemAdded)
                 End If
-                Exit Select
             Case "LinetypeItemChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LinetypeItemChanged, New LinetypeItemEventHandler(AddressOf app_LinetypeItemChanged)
                 Else
                     RemoveHandler app.LinetypeItemChanged, New LinetypeItemEventHandler(AddressOf app_LinetypeItemChanged)
                 End If
-                Exit Select
             Case "LinetypeItemDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.LinetypeItemDeleting, New LinetypeItemDeletingEventHandler(AddressOf app_LinetypeItemDeleting)
                 Else
                     RemoveHandler app.LinetypeItemDeleting, New LinetypeItemDeletingEventHandler(AddressOf app_LinetypeItemDeleting)
                 End If
-                Exit Select
             Case "LinewidthsChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LinewidthsChanged, New LinewidthsChangedEventHandler(AddressOf app_LinewidthsChanged)
                 Else
                     RemoveHandler app.LinewidthsChanged, New LinewidthsChangedEventHandler(AddressOf app_LinewidthsChanged)
                 End If
-                Exit Select
             Case "LinewidthItemChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.LinewidthItemChanged, New LinewidthItemEventHandler(AddressOf app_LinewidthItemChanged)
                 Else
                     RemoveHandler app.LinewidthItemChanged, New LinewidthItemEventHandler(AddressOf app_LinewidthItemChanged)
                 End If
-                Exit Select
             Case "ShapeSettingsChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeSettingsChanged, New ShapeSettingsEventHandler(AddressOf app_ShapeSettingsChanged)
                 Else
                     RemoveHandler app.ShapeSettingsChanged, New ShapeSettingsEventHandler(AddressOf app_ShapeSettingsChanged)
                 End If
-                Exit Select
             Case "ShapeSettingsStyleAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeSettingsStyleAdded, New ShapeSettingsStyleEventHandler(AddressOf app_ShapeSettingsStyleAdded)
                 Else
                     RemoveHandler app.ShapeSettingsStyleAdded, New ShapeSettingsStyleEventHandler(AddressOf app_ShapeSettingsStyleAdded)
                 End If
-                Exit Select
             Case "ShapeSettingsStyleChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeSettingsStyleChanged, New ShapeSettingsStyleEventHandler(AddressOf app_ShapeSettingsStyleChanged)
                 Else
                     RemoveHandler app.ShapeSettingsStyleChanged, New ShapeSettingsStyleEventHandler(AddressOf app_ShapeSettingsStyleChanged)
                 End If
-                Exit Select
             Case "ShapeSettingsStyleDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeSettingsStyleDeleting, New ShapeSettingsStyleDeletingEventHandler(AddressOf app_ShapeSettingsStyleDeleting)
                 Else
                     RemoveHandler app.ShapeSettingsStyleDeleting, New ShapeSettingsStyleDeletingEventHandler(AddressOf app_ShapeSettingsStyleDeleting)
                 End If
-                Exit Select
             Case "CurrentShapeSettingsStyleChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.CurrentShapeSettingsStyleChanged, New ShapeSettingsStyleEventHandler(AddressOf app_CurrentShapeSettingsStyleChanged)
                 Else
                     RemoveHandler app.CurrentShapeSettingsStyleChanged, New ShapeSettingsStyleEventHandler(AddressOf app_CurrentShapeSettingsStyleChanged)
                 End If
-                Exit Select
             Case "MasterDrawComponentAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.MasterDrawComponentAdded, New MasterDrawComponentEventHandler(AddressOf app_MasterDrawComponentAdded)
                 Else
                     RemoveHandler app.MasterDrawComponentAdded, New MasterDrawComponentEventHandler(AddressOf app_MasterDrawComponentAdded)
                 End If
-                Exit Select
             Case "MasterDrawComponentDeleting"
                 If e.Node.Checked = True Then
                     AddHandler app.MasterDrawComponentDeleting, New MasterDrawComponentDeletingEventHandler(AddressOf app_MasterDrawComponentDeleting)
                 Else
                     RemoveHandler app.MasterDrawComponentDeleting, New MasterDrawComponentDeletingEventHandler(AddressOf app_MasterDrawComponentDeleting)
                 End If
-                Exit Select
             Case "ShapeAdded"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeAdded, New ShapeEventHandler(AddressOf app_ShapeAdded)
                 Else
                     RemoveHandler app.ShapeAdded, New ShapeEventHandler(AddressOf app_ShapeAdded)
                 End If
-                Exit Select
             Case "ShapeChanged"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeChanged, New ShapeEventHandler(AddressOf app_ShapeChanged)
                 Else
                     RemoveHandler app.ShapeChanged, New ShapeEventHandler(AddressOf app_ShapeChanged)
                 End If
-                Exit Select
             Case "ShapeDelete"
                 If e.Node.Checked = True Then
                     AddHandler app.ShapeDelete, New ShapeEventHandler(AddressOf app_ShapeDelete)
                 Else
                     RemoveHandler app.ShapeDelete, New ShapeEventHandler(AddressOf app_ShapeDelete)
                 End If
-                Exit Select
             Case "ApplicationQuit"
                 If e.Node.Checked = True Then
                     ' ApplicationQuit uses the plain EventHandler delegate, unlike the other
@@ -987,7 +952,6 @@ Public Class Form1
                 Else
                     RemoveHandler app.ApplicationQuit, New EventHandler(AddressOf app_ApplicationQuit)
                 End If
-                Exit Select
         End Select
     End Sub
 
