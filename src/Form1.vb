@@ -448,7 +448,7 @@ Public Class Form1
         If e.Settings Is Nothing = False Then
             ' The settings object is logged by its runtime class name, so the line shows which
             ' kind of settings changed, not its values.
-            sb.Append(e.Settings.[GetType]().Name)
+            sb.Append(e.Settings.GetType().Name)
         End If
         sb.AppendLine()
         If Me.eventTextBox.IsDisposed = False Then
